@@ -102,12 +102,12 @@ Public Class frmFeiertage
 
         'Sortieren
         dvSprache = New DataView(dtSprache)
-        ' A zero in Liz.Item(0) lists languages by local name; any other value lists them by
+        ' A zero in Liz(0) lists languages by local name; any other value lists them by
         ' English name.
-        If CDbl(Liz.Item(0)) = 0 Then dvSprache.Sort = "Land" Else dvSprache.Sort = "Eng"
+        If CDbl(Liz(0)) = 0 Then dvSprache.Sort = "Land" Else dvSprache.Sort = "Eng"
         With cboSprache
             .DataSource = dvSprache
-            If CDbl(Liz.Item(0)) = 0 Then .DisplayMember = "Land" Else .DisplayMember = "Eng"
+            If CDbl(Liz(0)) = 0 Then .DisplayMember = "Land" Else .DisplayMember = "Eng"
             .ValueMember = "code"
         End With
 
@@ -324,9 +324,9 @@ Public Class frmFeiertage
         End If
 
         If chkAktuell.Checked = True Then
-            ProjectStarten("Aktuell")
+            mdProject.ProjectStarten("Aktuell")
         Else
-            ProjectStarten(txtDateiname.Text)
+            mdProject.ProjectStarten(txtDateiname.Text)
         End If
 
         'Version checken
@@ -449,9 +449,9 @@ Public Class frmFeiertage
 
         ' The project is opened with whatever path is in the text box, even if the dialog was
         ' cancelled, and it is closed again once its calendars are read.
-        ProjectStarten(txtDateiname.Text)
+        mdProject.ProjectStarten(txtDateiname.Text)
         KalenderEinlesen()
-        ProjectSchließen(0)
+        mdProject.ProjectSchließen(0)
 
     End Sub
 
@@ -460,7 +460,7 @@ Public Class frmFeiertage
     End Sub
 
     Private Sub Test()
-        ProjectStarten(txtDateiname.Text)
+        mdProject.ProjectStarten(txtDateiname.Text)
         KalenderEinlesen()
     End Sub
 
@@ -472,7 +472,7 @@ Public Class frmFeiertage
 
         'Fehler abfangen
         If Inhalt = "CallatorFehler" Then
-            ProjectSchließen(2)
+            mdProject.ProjectSchließen(2)
             MsgBox(Sprache(41), MsgBoxStyle.OkOnly, Sprache(35))
             chkAktuell.Checked = False
         End If
@@ -591,7 +591,7 @@ Public Class frmFeiertage
 
     Private Sub chkAktuell_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkAktuell.CheckedChanged
         If chkAktuell.Checked = True Then
-            ProjectStarten("Aktuell")
+            mdProject.ProjectStarten("Aktuell")
             KalenderEinlesen()
         End If
 

@@ -35,7 +35,7 @@ Module mdProject
             Try
                 ' A single yearly exception on the month and day of Datum, running from Datum to
                 ' 31 December of Bis, covers every year at once.
-                pro.BaseCalendars(Kalender).Exceptions.Add(ProExceptionType.pjYearlyMonthDay, Datum, DateSerial(Bis, 12, 31), , Tagname, , , , , Month(Datum), Day(Datum))
+                pro.BaseCalendars(Kalender).Exceptions.Add(ProExceptionType.pjYearlyMonthDay, Datum, DateSerial(Bis, 12, 31), , Tagname, , , , , Month(Datum), DateAndTime.Day(Datum))
             Catch ex As Exception
                 ' If the yearly exception cannot be added, the start moves one year later and the
                 ' add is retried. The routine stops after the first success or once the start

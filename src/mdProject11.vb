@@ -317,7 +317,7 @@ Module mdProject11
 
         For i = 1 To i - 1
             ' A two-day gap leaves one day between holidays, and that day is marked.
-            If DateDiff(DateInterval.Day, Feiertage(i - 1), Feiertage(i), 1, 1) = 2 Then
+            If DateDiff(DateInterval.Day, Feiertage(i - 1), Feiertage(i), FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) = 2 Then
                 TeilDatum = DateAdd(DateInterval.Day, -1, Feiertage(i))
 
                 ' This write is not in a Try, so a failure reaches the caller.
