@@ -257,7 +257,7 @@ Public Class frmFeiertage
 
                 Case 17, 18        'Feiertag Donnerstag
                     rowEin.Item(0) = Donnerstag(Jahr, rowEin.Item(4).ToString)
-                    If rowEin.Item(3) = 7 Then
+                    If rowEin.Item(3) = 17 Then
                         rowEin.Item(5) = True
                     End If
 
@@ -347,10 +347,10 @@ Public Class frmFeiertage
                         y = 1 : Exit For
                     End If
 
-                    ' Rows whose flag was never set are still DBNull and are skipped. The date
+                    ' Only ticked rows are entered; a flag that was never set is still DBNull. The date
                     ' check drops rows left without a real date, such as those whose Easter year
                     ' is missing.
-                    If IsDBNull(dgRow.Cells(5).Value) = False And dgRow.Cells(0).Value > #1/1/2000# Then
+                    If IsDBNull(dgRow.Cells(5).Value) = False AndAlso dgRow.Cells(5).Value And dgRow.Cells(0).Value > #1/1/2000# Then
 
                         Select Case dgRow.Cells(3).Value
                             Case 0, 2, 5, 6, 9, 10        'Fester Tag
@@ -366,7 +366,7 @@ Public Class frmFeiertage
                         y = 1 : Exit For
                     End If
 
-                    If IsDBNull(dgRow.Cells(5).Value) = False And dgRow.Cells(0).Value > #1/1/2000# Then
+                    If IsDBNull(dgRow.Cells(5).Value) = False AndAlso dgRow.Cells(5).Value And dgRow.Cells(0).Value > #1/1/2000# Then
 
                         Select Case dgRow.Cells(3).Value
                             Case 1, 3        'Ostertag
@@ -405,7 +405,7 @@ Public Class frmFeiertage
                         z = 1 : Exit For
                     End If
 
-                    If IsDBNull(dgRow.Cells(5).Value) = False And dgRow.Cells(0).Value > #1/1/2000# Then
+                    If IsDBNull(dgRow.Cells(5).Value) = False AndAlso dgRow.Cells(5).Value And dgRow.Cells(0).Value > #1/1/2000# Then
 
                         Select Case dgRow.Cells(3).Value
                             Case 0, 2        'Fester Tag

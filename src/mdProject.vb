@@ -304,6 +304,7 @@ Module mdProject
         Dim Zaehler, Verschieber As Int16
         Dim Neues As Date
 
+        Verschieber = FeiertageLesen(Tag)
         Array.Sort(Tag, 0, Verschieber - 1)
         For Zaehler = 1 To Verschieber - 1
             ' Two entries exactly two days apart give a bridge day on the day between them.
@@ -339,6 +340,19 @@ Module mdProject
             Next Zaehler
         End If
     End Sub
+
+    Public Function FeiertageLesen(ByVal Tage() As Date) As Int16
+        'die Daten der Feiertage, die Eintragen einträgt (angehakt, mit Datum, ohne Brückentage), höchstens so viele wie Tage fasst
+        Dim Anzahl As Int16 = 0
+        For Each dgRow As DataGridViewRow In frmFeiertage.dgTage.Rows
+            If Anzahl > UBound(Tage) Or (Demo And dgRow.Index >= 8) Then Exit For
+            If IsDBNull(dgRow.Cells(5).Value) = False AndAlso dgRow.Cells(5).Value And dgRow.Cells(0).Value > #1/1/2000# And (dgRow.Cells(3).Value < 11 Or dgRow.Cells(3).Value > 13) Then
+                Tage(Anzahl) = dgRow.Cells(0).Value
+                Anzahl += 1
+            End If
+        Next dgRow
+        Return Anzahl
+    End Function
 
     Public Sub NLBefreiungstag(ByVal Datum As Date, ByVal Bis As Int16, ByVal Tagname As String, ByVal Kalender As String)
         'ist eine Haupt- und unterabteilung eines Ministeriums von der Arbeit befreit, soll trotzdem gearbeitet werden

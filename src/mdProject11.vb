@@ -312,7 +312,7 @@ Module mdProject11
         Dim i As Short
         Dim TeilDatum As Date
 
-
+        i = FeiertageLesen(Feiertage)
         Array.Sort(Feiertage, 0, i - 1)
 
         For i = 1 To i - 1
