@@ -4,16 +4,6 @@ Imports MSProj = Microsoft.Office.Interop.MSProject
 Public Class EintragenTests
     Inherits FormTest
 
-    ' Enter goes into calendar "Feiertage" (made new) of a stand-in project file, for this year and the next.
-    ' Choosing a year ticks the rows anew, so a row is (un)ticked after this.
-    Private Shared Function Vorbereiten() As frmFeiertage
-        Dim Fenster = Hauptfenster()
-        Fenster.txtDateiname.Text = ProjektDatei("Standard")
-        Fenster.cbKalender.Text = "Feiertage"
-        Fenster.cboJahreBis.SelectedIndex = 1
-        Return Fenster
-    End Function
-
     <Fact>
     Public Sub EintragenVersion12TrägtJedeArtFürJedesJahrEin()
         Dim Samstag = Erster(Jahr, 6, DayOfWeek.Saturday), Dienstag = Erster(Jahr, 10, DayOfWeek.Tuesday)
@@ -33,10 +23,9 @@ Public Class EintragenTests
             Text(Dienstag) & ", " & Text(Dienstag.AddYears(1)) & " Dienstag",
             Text(Dienstag.AddDays(1)) & " brückentag", Text(Dienstag.AddDays(3)) & " brückentag"}
         For Each J In {Jahr, Jahr + 1}
-            Dim Mai31 As New Date(J, 5, 31), Sep15 As New Date(J, 9, 15)
-            Dim Donnerstag = Sep15.AddDays(-((Sep15.DayOfWeek - DayOfWeek.Thursday + 6) Mod 7 + 1))
+            Dim Donnerstag = DonnerstagVor(New Date(J, 9, 15))
             Erwartet.Add(Text(Ostern(J, "ost").AddDays(-2)) & " Karfreitag")
-            Erwartet.Add(Text(Mai31.AddDays(-((Mai31.DayOfWeek + 6) Mod 7))) & " Montag")
+            Erwartet.Add(Text(MontagBis(New Date(J, 5, 31))) & " Montag")
             Erwartet.Add(Text(Donnerstag) & " Donnerstag")
             If J = Jahr Then Erwartet.Add(Text(Donnerstag.AddDays(1)) & " brückentag")
         Next
@@ -65,8 +54,7 @@ Public Class EintragenTests
         Dim Zeilen = Ausgabe.ToString()
         Dim Erwartet As New List(Of Date) From {Sonntag, Sonntag.AddDays(1), Dienstag.AddDays(-1)}
         For Each J In {Jahr, Jahr + 1}
-            Dim Nov22 As New Date(J, 11, 22)
-            Erwartet.AddRange({New Date(J, 1, 1), Ostern(J, "ostort").AddDays(1), Nov22.AddDays(-((Nov22.DayOfWeek - DayOfWeek.Wednesday + 7) Mod 7))})
+            Erwartet.AddRange({New Date(J, 1, 1), Ostern(J, "ostort").AddDays(1), BußUndBettag(J)})
         Next
         For Each Tag In Erwartet
             Assert.Contains("Feiertage: " & Text(Tag) & " " & Environment.NewLine, Zeilen)

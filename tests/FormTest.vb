@@ -117,6 +117,30 @@ Public MustInherit Class FormTest
         Return Tag.AddDays((Wochentag - Tag.DayOfWeek + 7) Mod 7)
     End Function
 
+    ' Enter goes into calendar "Feiertage" (made new) of a stand-in project file, for this year and the next.
+    ' Choosing a year ticks the rows anew, so a row is (un)ticked after this.
+    Friend Shared Function Vorbereiten() As Feiertage1.frmFeiertage
+        Dim Fenster = Hauptfenster()
+        Fenster.txtDateiname.Text = ProjektDatei("Standard")
+        Fenster.cbKalender.Text = "Feiertage"
+        Fenster.cboJahreBis.SelectedIndex = 1
+        Return Fenster
+    End Function
+
+    ' The Monday on or before the day, the Thursday before it, and the Wednesday before 23 November.
+    Protected Shared Function MontagBis(ByVal Tag As Date) As Date
+        Return Tag.AddDays(-((Tag.DayOfWeek + 6) Mod 7))
+    End Function
+
+    Protected Shared Function DonnerstagVor(ByVal Tag As Date) As Date
+        Return Tag.AddDays(-((Tag.DayOfWeek - DayOfWeek.Thursday + 6) Mod 7 + 1))
+    End Function
+
+    Protected Shared Function BußUndBettag(ByVal Jahr As Integer) As Date
+        Dim Tag As New Date(Jahr, 11, 22)
+        Return Tag.AddDays(-((Tag.DayOfWeek - DayOfWeek.Wednesday + 7) Mod 7))
+    End Function
+
     Protected Shared Function Text(ByVal Tag As Date) As String
         Return Tag.ToString("dd.MM.yyyy")
     End Function
