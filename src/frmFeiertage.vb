@@ -210,7 +210,7 @@ Public Class frmFeiertage
                     ' Wert is a day offset from Easter; negative values give earlier days.
                     rowEin.Item(0) = DateAdd(DateInterval.Day, rowEin.Item(4), dtOst)
 
-                    If rowEin.Item(3) = 1 Then rowEin.Item(5) = True
+                    If rowEin.Item(3) = 1 Or rowEin.Item(3) = 15 Then rowEin.Item(5) = True
 
                 Case 4
                     rowEin.Item(0) = BußBettag(Jahr)
@@ -360,6 +360,7 @@ Public Class frmFeiertage
                     y += 1
                 Next dgRow
 
+                y = 1
                 For Each dgRow As DataGridViewRow In dgTage.Rows
                     'Demo
                     If Demo And y > 8 Then

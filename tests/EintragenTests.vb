@@ -36,6 +36,18 @@ Public Class EintragenTests
         Assert.DoesNotContain("Fünfjahr", Zeilen)
     End Sub
 
+    ' Six rows and the grid's new row: in demo mode the second pass must count from 1 again.
+    <Fact>
+    Public Sub EintragenVersion12TrägtImDemoDieOstertageEinerKurzenListeFürJedesJahrEin()
+        LandSchreiben("de", "01.01.|0|New Year|Neujahr", "-2|1|Good Friday|Karfreitag", "1|15|Orthodox Easter Monday|Orthodoxer Ostermontag",
+                      "01.05.|0|Labour Day|Tag der Arbeit", "03.10.|0|Unity Day|Tag der Einheit", "25.12.|0|Christmas|Weihnachten")
+        Ausführen(Sub() Vorbereiten().cmdEintragen.PerformClick())
+        For Each J In {Jahr, Jahr + 1}
+            Assert.Contains("Feiertage: " & Text(Ostern(J, "ost").AddDays(-2)) & " Karfreitag" & Environment.NewLine, Ausgabe.ToString())
+            Assert.Contains("Feiertage: " & Text(Ostern(J, "ostort").AddDays(1)) & " Orthodoxer Ostermontag" & Environment.NewLine, Ausgabe.ToString())
+        Next
+    End Sub
+
     <Fact>
     Public Sub EintragenVersion11SetztDieTageArbeitsfrei()
         Environment.SetEnvironmentVariable("MSPROJECT_VERSION", "11.0")
@@ -47,7 +59,6 @@ Public Class EintragenTests
                       Dim Fenster = Vorbereiten()
                       Zeile(Fenster, "Zweiter").Cells(5).Value = False
                       Zeile(Fenster, "Buß- und Bettag").Cells(5).Value = True
-                      Zeile(Fenster, "Orthodoxer Ostermontag").Cells(5).Value = True
                       Fenster.cmdEintragen.PerformClick()
                       Assert.Equal({"Eintragungen abgeschlossen."}, Meldungen)
                   End Sub)
