@@ -73,6 +73,7 @@ Public Class frmDatei
     Private Sub cmdRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRead.Click
 
         lbDaten.Items.Clear()
+        Änd = False
         DateiLesen(txtDatei.Text)
 
 
@@ -86,7 +87,12 @@ Public Class frmDatei
         Dim Code As New clsCode
 
 
-        Text = My.Computer.FileSystem.ReadAllText(My.Application.Info.DirectoryPath & "\source\" & Datei & ".inop")
+        Try
+            Text = My.Computer.FileSystem.ReadAllText(My.Application.Info.DirectoryPath & "\source\" & Datei & ".inop")
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Exit Sub
+        End Try
 
         Dim Zeile As Integer = 25
 
@@ -110,8 +116,7 @@ Public Class frmDatei
 
             txtDatum.Text = Trim(Mid(lbDaten.SelectedItem.ToString, 1, 10))
             txtEnglisch.Text = Trim(Mid(lbDaten.SelectedItem.ToString, 13, 100))
-            ' Starting at 113 includes the separator space, which Trim drops.
-            txtLandessprache.Text = Trim(Mid(lbDaten.SelectedItem.ToString, 113, 100))
+            txtLandessprache.Text = Trim(Mid(lbDaten.SelectedItem.ToString, 114, 100))
             cboOption.SelectedIndex = CInt(Trim(Mid(lbDaten.SelectedItem.ToString, 11, 2)))
             Änd = True
             ÄndNr = lbDaten.SelectedIndex
@@ -128,6 +133,8 @@ Public Class frmDatei
 
     Private Sub cmdLösch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLösch.Click
         If lbDaten.SelectedIndex >= 0 Then
+            ' The row being edited keeps its place in ÄndNr; deleting it ends the edit.
+            If ÄndNr = lbDaten.SelectedIndex Then Änd = False Else If ÄndNr > lbDaten.SelectedIndex Then ÄndNr -= 1
             lbDaten.Items.RemoveAt(lbDaten.SelectedIndex)
         End If
     End Sub
@@ -143,6 +150,7 @@ Public Class frmDatei
             T = lbDaten.SelectedItem.ToString
             Z = lbDaten.SelectedIndex
 
+            If ÄndNr = Z Then ÄndNr = Z - 1 Else If ÄndNr = Z - 1 Then ÄndNr = Z
             lbDaten.Items.RemoveAt(Z)
             lbDaten.Items.Insert(Z - 1, T)
             lbDaten.SelectedIndex = Z - 1
@@ -160,6 +168,7 @@ Public Class frmDatei
             T = lbDaten.SelectedItem.ToString
             Z = lbDaten.SelectedIndex
 
+            If ÄndNr = Z Then ÄndNr = Z + 1 Else If ÄndNr = Z + 1 Then ÄndNr = Z
             lbDaten.Items.RemoveAt(Z)
             lbDaten.Items.Insert(Z + 1, T)
             lbDaten.SelectedIndex = Z + 1

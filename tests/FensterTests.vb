@@ -134,6 +134,10 @@ Public Class FensterTests
                       Editor.cmdWrite.PerformClick()
                       Editor.cmdRead.PerformClick()
                       Assert.Equal(Liste, Editor.lbDaten.Items.Cast(Of String))
+                      Editor.txtDatei.Text = "fehlt"
+                      Editor.cmdRead.PerformClick()
+                      Assert.Contains("fehlt.inop", Assert.Single(Meldungen))
+                      Assert.Equal(0, Editor.lbDaten.Items.Count)
                       Dim Fenster = Hauptfenster()
                       Assert.Equal(Ostern(Jahr, "ost").AddDays(-2), Zeile(Fenster, "Karfreitag").Cells(0).Value)
                       Assert.Equal(2, CType(Fenster.dgTage.DataSource, DataView).Count)
@@ -154,6 +158,14 @@ Public Class FensterTests
                       Assert.Equal(2, Editor.lbDaten.Items.Count)
                       Assert.Equal("Late May Bank Holiday", Editor.lbDaten.Items(0).ToString().Substring(12, 100).Trim())
                       Assert.Equal(0, Editor.lbDaten.SelectedIndex)
+                      ' The row being edited keeps its place when a row before it is deleted.
+                      Editor.lbDaten.SelectedIndex = 1
+                      Editor.cmdÄndern.PerformClick()
+                      Editor.lbDaten.SelectedIndex = 0
+                      Editor.cmdLösch.PerformClick()
+                      Editor.txtEnglisch.Text = "Christmas"
+                      Editor.cmdAdd.PerformClick()
+                      Assert.Equal({"Christmas"}, Editor.lbDaten.Items.Cast(Of String).Select(Function(Eintrag) Eintrag.Substring(12, 100).Trim()))
                   End Sub)
     End Sub
 End Class
