@@ -207,8 +207,9 @@ Public Class frmFeiertage
                             dtOst = OsternSuchen(Jahr, "ostort")
                         End If
                     End If
-                    ' Wert is a day offset from Easter; negative values give earlier days.
-                    rowEin.Item(0) = DateAdd(DateInterval.Day, rowEin.Item(4), dtOst)
+                    ' Wert is a day offset from Easter; negative values give earlier days. A year
+                    ' missing from the file keeps the default date, which cmdEintragen drops.
+                    rowEin.Item(0) = If(dtOst = Nothing, dtOst, DateAdd(DateInterval.Day, rowEin.Item(4), dtOst))
 
                     If rowEin.Item(3) = 1 Or rowEin.Item(3) = 15 Then rowEin.Item(5) = True
 
@@ -331,12 +332,12 @@ Public Class frmFeiertage
 
         'Version checken
         version = ProjectVersion()
-        ' The major version is the text before the first dot, so "12.0" gives 12. Majors above 12
-        ' match no case below, so nothing is written, yet the final message still appears.
+        ' The major version is the text before the first dot, so "12.0" gives 12. Later versions
+        ' enter like version 12.
         intVersion = Mid(version, 1, InStr(version, ".") - 1)
 
         Select Case intVersion
-            Case 12     'Version 2007
+            Case Is >= 12     'ab Version 2007
                 mdProject.KalenderVorhanden(cbKalender.Text)
                 y = 1
                 ' Fixed-date types are written in a first pass, and the second pass adds the

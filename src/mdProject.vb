@@ -54,8 +54,10 @@ Module mdProject
         For Y = Von To Bis
 
             ' Diff is counted from the date read for year Y, so Diff = -2 gives two days before
-            ' it. If the year is missing from the file, the default Date value plus Diff is used.
-            Datum = DateAdd(DateInterval.Day, Diff, OsternSuchen(Y, Datei))
+            ' it. A year missing from the file gives the default Date value and is skipped.
+            Datum = OsternSuchen(Y, Datei)
+            If Datum = Nothing Then Continue For
+            Datum = DateAdd(DateInterval.Day, Diff, Datum)
             'damit kein Fehler auftritt wenn es den Kalendereintrag für das Datum schon gibt
             Try
                 pro.BaseCalendars(Kalender).Exceptions.Add(ProExceptionType.pjDaily, Datum, Datum, , Tagname)
@@ -305,12 +307,15 @@ Module mdProject
         Dim Neues As Date
 
         Verschieber = FeiertageLesen(Tag)
-        Array.Sort(Tag, 0, Verschieber - 1)
+        Array.Sort(Tag, 0, Verschieber)
         For Zaehler = 1 To Verschieber - 1
             ' Two entries exactly two days apart give a bridge day on the day between them.
             If DateDiff(DateInterval.Day, Tag(Zaehler - 1), Tag(Zaehler), vbSunday, FirstWeekOfYear.Jan1) = 2 Then
                 Neues = DateAdd(DateInterval.Day, -1, Tag(Zaehler))
-                pro.BaseCalendars(Kalender).Exceptions.Add(MSProj.PjExceptionType.pjDaily, Neues, Neues, , Tagname)
+                Try
+                    pro.BaseCalendars(Kalender).Exceptions.Add(MSProj.PjExceptionType.pjDaily, Neues, Neues, , Tagname)
+                Catch ex As Exception
+                End Try
             End If
         Next Zaehler
 

@@ -79,8 +79,11 @@ Module mdProject11
 
         For i = Von To Bis
 
-            ' Diff counts days from the file's date. Diff = -2 marks two days before it.
-            Datum = DateAdd(DateInterval.Day, Diff, OsternSuchen(i, Datei))
+            ' Diff counts days from the file's date. Diff = -2 marks two days before it. A year
+            ' missing from the file gives the default Date value and is skipped.
+            Datum = OsternSuchen(i, Datei)
+            If Datum = Nothing Then Continue For
+            Datum = DateAdd(DateInterval.Day, Diff, Datum)
 
             Try
                 pro.BaseCalendars.Item(Kalender).Period(Datum).Working = False
@@ -225,7 +228,7 @@ Module mdProject11
                             Exit Do
                         End If
                     Catch ex As Exception
-                        NewDay = DateAdd(DateInterval.Day, 1, NewDay)
+                        Exit Do
                     End Try
 
                 Loop
@@ -256,7 +259,7 @@ Module mdProject11
                             Exit Do
                         End If
                     Catch ex As Exception
-                        NewDay = DateAdd(DateInterval.Day, 1, NewDay)
+                        Exit Do
                     End Try
 
                 Loop
@@ -287,7 +290,7 @@ Module mdProject11
                             pro.BaseCalendars.Item(Kalender).Period(NewDay).Working = False
                             Exit Do
                         Catch ex As Exception
-                            NewDay = DateAdd(DateInterval.Day, 1, NewDay)
+                            Exit Do
                         End Try
 
                     Loop
@@ -313,7 +316,7 @@ Module mdProject11
         Dim TeilDatum As Date
 
         i = FeiertageLesen(Feiertage)
-        Array.Sort(Feiertage, 0, i - 1)
+        Array.Sort(Feiertage, 0, i)
 
         For i = 1 To i - 1
             ' A two-day gap leaves one day between holidays, and that day is marked.

@@ -49,6 +49,42 @@ Public Class EintragenTests
     End Sub
 
     <Fact>
+    Public Sub EintragenSpätererVersionenWieVersion12()
+        Environment.SetEnvironmentVariable("MSPROJECT_VERSION", "16.0")
+        Ausführen(Sub() Vorbereiten().cmdEintragen.PerformClick())
+        Assert.Contains("Feiertage: " & Text(New Date(Jahr, 1, 1)) & ", " & Text(New Date(Jahr + 1, 1, 1)) & " Neujahr" & Environment.NewLine, Ausgabe.ToString())
+    End Sub
+
+    ' A bridge-day row with no other holiday ticked, in both versions; then two bridge-day rows that find the same day.
+    <Fact>
+    Public Sub EintragenBrückentagOhneFeiertageUndZweimalDerselbe()
+        LandSchreiben("de", "01.12.|11|Bridge|Brücke")
+        For Each Version In {"12.0", "11.0"}
+            Environment.SetEnvironmentVariable("MSPROJECT_VERSION", Version)
+            Ausführen(Sub() Vorbereiten().cmdEintragen.PerformClick())
+        Next
+        Environment.SetEnvironmentVariable("MSPROJECT_VERSION", Nothing)
+        LandSchreiben("de", "10.11.|0|First|Erster", "12.11.|0|Second|Zweiter", "01.12.|11|Bridge|Brücke", "01.12.|12|Bridge 2|Brücke 2")
+        Ausführen(Sub() Vorbereiten().cmdEintragen.PerformClick())
+        Assert.Equal(Enumerable.Repeat("Eintragungen abgeschlossen.", 3), Meldungen)
+        Assert.Contains("Feiertage: " & Text(New Date(Jahr, 11, 11)) & " brückentag" & Environment.NewLine, Ausgabe.ToString())
+    End Sub
+
+    ' Easter of this year only: the next year is skipped in both versions, and as start year it shows no date to enter.
+    <Fact>
+    Public Sub EintragenLässtEinJahrOhneOsterdatumAus()
+        Dim Karfreitag = Text(Ostern(Jahr, "ost").AddDays(-2))
+        IO.File.WriteAllText(IO.Path.Combine(Quelle, "ost.inop"), Text(Ostern(Jahr, "ost")))
+        LandSchreiben("de", "-2|1|Good Friday|Karfreitag")
+        For Each Version In {"12.0", "11.0"}
+            Environment.SetEnvironmentVariable("MSPROJECT_VERSION", Version)
+            Ausführen(Sub() Vorbereiten().cmdEintragen.PerformClick())
+        Next
+        Ausführen(Sub() Hauptfenster().cboJahr.SelectedIndex = 1)
+        Assert.Equal({"Feiertage: " & Karfreitag & " Karfreitag", "Feiertage: " & Karfreitag & " "}, Ausgabe.ToString().Split({Environment.NewLine}, StringSplitOptions.RemoveEmptyEntries))
+    End Sub
+
+    <Fact>
     Public Sub EintragenVersion11SetztDieTageArbeitsfrei()
         Environment.SetEnvironmentVariable("MSPROJECT_VERSION", "11.0")
         Dim Sonntag = Erster(Jahr, 7, DayOfWeek.Sunday), Dienstag = Erster(Jahr, 10, DayOfWeek.Tuesday)

@@ -23,6 +23,9 @@ Public Class RegelnTests
         mdProject11.TagEintragen(#6/8/2026#, 2026, 2026, "", "Alt")
         mdProject11.BankHolidayEintragen(#6/6/2026#, 2026, "", "Alt")
         mdProject11.BankHolidaySonntagEintragen(#6/7/2026#, 2026, "", "Alt")
+        ' A calendar that is not there ends the search for a free day.
+        mdProject11.BankHolidayEintragen(#6/6/2026#, 2026, "", "Fehlt")
+        mdProject11.BankHolidaySonntagEintragen(#6/7/2026#, 2026, "", "Fehlt")
         Assert.Equal({"Standard: 08.06.2026 Montag", "Standard: 09.06.2026 Samstag", "Standard: 10.06.2026 Sonntag",
                       "Alt: 08.06.2026 ", "Alt: 09.06.2026 ", "Alt: 10.06.2026 "}, Zeilen())
     End Sub
@@ -34,6 +37,7 @@ Public Class RegelnTests
         mdProject.InaugurationDayEintragen(#1/20/2025#, 2041, "Inauguration", "Standard")
         mdProject.NLBefreiungstag(#5/5/2024#, 2031, "NL", "Standard")
         mdProject11.InaugurationDayEintragen(#1/20/2040#, 2041, "", "Alt")
+        mdProject11.InaugurationDayEintragen(#1/20/2041#, 2041, "", "Fehlt")
         mdProject11.NLBefreiungstag(#5/5/2024#, 2026, "", "Alt")
         Assert.Equal({"Standard: 20.01.2025 Inauguration", "Standard: 20.01.2029 Inauguration", "Standard: 20.01.2033 Inauguration",
                       "Standard: 20.01.2037 Inauguration", "Standard: 21.01.2041 Inauguration",
