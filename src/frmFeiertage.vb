@@ -80,10 +80,10 @@ Public Class frmFeiertage
                 'Entschlüsseln
                 strAlles = cd.TextDecode(colBreite, strZeichen)
                 ' Decoded layout: characters 1-5 hold the code, 13-112 the English name and
-                ' 113-212 the local name.
+                ' 114-213 the local name.
                 rowEin.Item(0) = Trim(Mid(strAlles, 1, 5))      'Code
                 rowEin.Item(1) = Trim(Mid(strAlles, 13, 100))   'Engl Bezeichnung
-                rowEin.Item(2) = Trim(Mid(strAlles, 113, 100))  'Örtlich, Landessprache
+                rowEin.Item(2) = Trim(Mid(strAlles, 114, 100))  'Örtlich, Landessprache
                 .Rows.Add(rowEin)
                 ' The key passed to TextDecode starts at 25 and grows by one per record, so
                 ' records must be decoded in file order; dropping or reordering one record garbles
@@ -154,7 +154,7 @@ Public Class frmFeiertage
                 ' DatumSetzen, and column 5 (Einfügen) stays DBNull unless DatumSetzen sets it.
                 rowEin.Item(4) = Trim(Mid(strAlles, 1, 9))       'Datum
                 rowEin.Item(1) = Trim(Mid(strAlles, 13, 100))    'Feiertag Englisch
-                rowEin.Item(2) = Trim(Mid(strAlles, 113, 100))   'Feiertag Und Dialekt
+                rowEin.Item(2) = Trim(Mid(strAlles, 114, 100))   'Feiertag Und Dialekt
                 rowEin.Item(3) = Trim(Mid(strAlles, 11, 2))      'Art
 
                 .Rows.Add(rowEin)
@@ -200,12 +200,10 @@ Public Class frmFeiertage
 
                 Case 1, 3, 15, 16        'Feiertag Ostern / Karfreitag
                     'Ostern suchen
-                    If dtOst = Nothing Then
-                        If rowEin.Item(3) = 1 Or rowEin.Item(3) = 3 Then
-                            dtOst = OsternSuchen(Jahr, "ost")
-                        Else
-                            dtOst = OsternSuchen(Jahr, "ostort")
-                        End If
+                    If rowEin.Item(3) = 1 Or rowEin.Item(3) = 3 Then
+                        dtOst = OsternSuchen(Jahr, "ost")
+                    Else
+                        dtOst = OsternSuchen(Jahr, "ostort")
                     End If
                     ' Wert is a day offset from Easter; negative values give earlier days. A year
                     ' missing from the file keeps the default date, which cmdEintragen drops.
@@ -539,6 +537,10 @@ Public Class frmFeiertage
         Try
             TagDateiLesen(cboSprache.SelectedValue)
             DatumSetzen(cboJahr.Text)
+            ' The new view brings new columns: hide type and value again and set the headers.
+            dgTage.Columns(3).Visible = False
+            dgTage.Columns(4).Visible = False
+            SpracheSetzen()
         Catch ex As Exception
 
         End Try
