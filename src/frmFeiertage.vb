@@ -11,7 +11,6 @@ Public Class frmFeiertage
 
     Private Sub frmFeiertage_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim x As Integer
-        Dim y As Integer
 
         StatusPrüfen()
 
@@ -55,8 +54,6 @@ Public Class frmFeiertage
         Dim strAlles As String
 
         Dim colBreite As Integer = 25
-        Dim strDatei As String
-        Dim i As Integer = 0
 
         'Inhalt einlesen
         strInhalt = My.Computer.FileSystem.ReadAllText(My.Application.Info.DirectoryPath & "\source\" & Datei & ".inop")
@@ -122,8 +119,6 @@ Public Class frmFeiertage
         Dim strAlles As String
 
         Dim colBreite As Integer = 25
-        Dim strDatei As String
-
 
         'Inhalt einlesen
         dtTage = New DataTable
@@ -278,9 +273,7 @@ Public Class frmFeiertage
     ''' which cmdEintragen drops through its year-2000 check.
     ''' </summary>
     Private Function OsternSuchen(ByVal Jahr As String, ByVal Datei As String) As Date
-        Dim cd As New clsCode
         Dim Text As String
-        Dim strDatei As String
         Dim Wert As String
 
         'Ostern berechnen
@@ -306,7 +299,6 @@ Public Class frmFeiertage
     End Sub
 
     Private Sub cmdEintragen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdEintragen.Click
-        Dim x As Integer
         Dim version As String
         Dim intVersion As Integer
         Dim z As Short

@@ -68,7 +68,6 @@ Module mdProject
 
     Private Function OsternSuchen(ByVal Jahr As String, ByVal Datei As String) As Date
         Dim funddatum As Date
-        Dim ansiZeit As New clsCode
         Dim liste As String
         Dim einzeln As String
 

@@ -54,7 +54,6 @@ Module mdProject11
     End Sub
 
     Private Function OsternSuchen(ByVal Jahr As String, ByVal Datei As String) As Date
-        Dim objFeiertage As New clsCode
         Dim OsternString As String = My.Computer.FileSystem.ReadAllText(My.Application.Info.DirectoryPath + "\source\" + Datei + ".inop")
         Dim SuchDatum As String
 
