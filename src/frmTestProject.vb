@@ -5,11 +5,6 @@ Public Class frmTestProject
     '*********************************************************************************
 
     Private ProApp As Microsoft.Office.Interop.MSProject.Application
-    Public Enum ProExceptionType As Integer
-        pjDaily = 1
-        pjYearlyMonthDay = 2
-        pjYearlyPositional = 3
-    End Enum
 
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click

@@ -2,11 +2,6 @@ Imports MSProj = Microsoft.Office.Interop.MSProject
 
 Module mdProject
 
-    Public Enum ProExceptionType
-        pjDaily = 1
-        pjYearlyMonthDay = 2
-    End Enum
-
     Public ProApp As MSProj.Application
     Public pro As MSProj.Project
 
@@ -35,7 +30,7 @@ Module mdProject
             Try
                 ' A single yearly exception on the month and day of Datum, running from Datum to
                 ' 31 December of Bis, covers every year at once.
-                pro.BaseCalendars(Kalender).Exceptions.Add(ProExceptionType.pjYearlyMonthDay, Datum, DateSerial(Bis, 12, 31), , Tagname, , , , , Month(Datum), DateAndTime.Day(Datum))
+                pro.BaseCalendars(Kalender).Exceptions.Add(MSProj.PjExceptionType.pjYearlyMonthDay, Datum, DateSerial(Bis, 12, 31), , Tagname, , , , , Month(Datum), DateAndTime.Day(Datum))
             Catch ex As Exception
                 ' If the yearly exception cannot be added, the start moves one year later and the
                 ' add is retried. The routine stops after the first success or once the start
@@ -60,7 +55,7 @@ Module mdProject
             Datum = DateAdd(DateInterval.Day, Diff, Datum)
             'damit kein Fehler auftritt wenn es den Kalendereintrag für das Datum schon gibt
             Try
-                pro.BaseCalendars(Kalender).Exceptions.Add(ProExceptionType.pjDaily, Datum, Datum, , Tagname)
+                pro.BaseCalendars(Kalender).Exceptions.Add(MSProj.PjExceptionType.pjDaily, Datum, Datum, , Tagname)
             Catch ex As Exception
             End Try
         Next Y
