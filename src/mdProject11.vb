@@ -32,7 +32,7 @@ Module mdProject11
         End Try
 
         ' Project is quit only when no windows remain open.
-        If ProApp.Windows.Count < 1 Then ProApp.Quit(2)
+        If ProApp.Windows.Count < 1 Then ProApp.Quit(PjSaveType.pjPromptSave)
         ProApp = Nothing
 
     End Sub
@@ -112,7 +112,7 @@ Module mdProject11
         Dim BußBettag As Date
 
         For i = Von To Bis
-            WochenTag = Weekday(DateSerial(i, 11, 23), 1)
+            WochenTag = Weekday(DateSerial(i, 11, 23), FirstDayOfWeek.Sunday)
 
             ' Weekday counts Sunday as 1. Sunday to Wednesday go back 4 to 7 days and Thursday to
             ' Saturday go back 1 to 3, so the result is the Wednesday from 16 to 22 November. If
@@ -151,7 +151,7 @@ Module mdProject11
 
             ' DateSerial takes year, month, day, so the number after the first two characters is
             ' the month and the first two characters are the day.
-            WochenTag = Weekday(DateSerial(i, Tag, Monat), 1)
+            WochenTag = Weekday(DateSerial(i, Tag, Monat), FirstDayOfWeek.Sunday)
 
             ' A Sunday goes back 6 days and any other day goes back to the Monday of its week,
             ' giving the Monday on or before the date. A Saturday goes back 5.
@@ -184,7 +184,7 @@ Module mdProject11
 
             Monat = Mid(Wert, 1, 2)
 
-            WochenTag = Weekday(DateSerial(i, Tag, Monat), 1)
+            WochenTag = Weekday(DateSerial(i, Tag, Monat), FirstDayOfWeek.Sunday)
 
             ' The result is always the Thursday strictly before the date. A Thursday yields the
             ' one a week earlier, and a Saturday goes back 2.
@@ -208,7 +208,7 @@ Module mdProject11
         Dim NewDay As Date
 
         For i = Von To Bis
-            WochenTag = Weekday(Datum, 2)
+            WochenTag = Weekday(Datum, FirstDayOfWeek.Monday)
 
             ' Weekday counts Monday as 1. Only Saturday and Sunday get a substitute, the following
             ' Monday (2 days after Saturday, 1 after Sunday). The date itself is not marked here.
@@ -244,7 +244,7 @@ Module mdProject11
         Dim NewDay As Date
 
         For i = Von To Bis
-            WochenTag = Weekday(Datum, 2)
+            WochenTag = Weekday(Datum, FirstDayOfWeek.Monday)
 
             If WochenTag > 6 Then
                 NewDay = DateAdd(DateInterval.Day, (8 - WochenTag), Datum)
@@ -278,7 +278,7 @@ Module mdProject11
             ' i and Year(Datum) advance together, so only years leaving remainder 1 when divided
             ' by 4 are marked.
             If i Mod 4 = 1 Then
-                WochenTag = Weekday(Datum, 2)
+                WochenTag = Weekday(Datum, FirstDayOfWeek.Monday)
 
                 ' A Sunday moves to Monday without skipping days that are already non-working.
                 If WochenTag > 6 Then
@@ -330,7 +330,7 @@ Module mdProject11
         ' Marks the Monday before each Tuesday holiday.
         If Art = 12 Then
             For i = 0 To i - 1
-                If Weekday(Feiertage(i), 2) = 2 Then
+                If Weekday(Feiertage(i), FirstDayOfWeek.Monday) = 2 Then
                     TeilDatum = DateAdd(DateInterval.Day, -1, Feiertage(i))
 
                     Try
@@ -344,7 +344,7 @@ Module mdProject11
         ' Marks the Friday after each Thursday holiday.
         If Art = 11 Then
             For i = 0 To i - 1
-                If Weekday(Feiertage(i), 2) = 4 Then
+                If Weekday(Feiertage(i), FirstDayOfWeek.Monday) = 4 Then
                     TeilDatum = DateAdd(DateInterval.Day, 1, Feiertage(i))
 
                     Try
