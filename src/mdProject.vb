@@ -154,20 +154,20 @@ Module mdProject
         Dim tag, Monat As Integer
         For X = Von To Bis
             Try
-                tag = Mid(Wert, 3)
+                Monat = Mid(Wert, 3)
             Catch ex As Exception
-                tag = Mid(Wert, 4)
+                Monat = Mid(Wert, 4)
             End Try
-            Monat = Mid(Wert, 1, 2)
+            tag = Mid(Wert, 1, 2)
             ' Characters 1 to 2 of Wert are passed as the day argument of DateSerial. The rest,
             ' from position 3 (or from 4 if that does not convert), is passed as the month.
-            Wtag = Weekday(DateSerial(X, tag, Monat), vbSunday)
+            Wtag = Weekday(DateSerial(X, Monat, tag), vbSunday)
             ' The result is always the Monday on or before that date. A Sunday (1) goes back 6
             ' days and a Thursday (5) goes back 3.
             If Wtag < 2 Then
-                Datum = DateAdd(DateInterval.Day, (5 + Wtag) * -1, DateSerial(X, tag, Monat))
+                Datum = DateAdd(DateInterval.Day, (5 + Wtag) * -1, DateSerial(X, Monat, tag))
             Else
-                Datum = DateAdd(DateInterval.Day, (Wtag - 2) * -1, DateSerial(X, tag, Monat))
+                Datum = DateAdd(DateInterval.Day, (Wtag - 2) * -1, DateSerial(X, Monat, tag))
             End If
             Try
                 pro.BaseCalendars(Kalender).Exceptions.Add(MSProj.PjExceptionType.pjDaily, Datum, Datum, , Tagname)
@@ -184,18 +184,18 @@ Module mdProject
         Dim tag, Monat As Integer
         For X = Von To Bis
             Try
-                tag = Mid(Wert, 3)
+                Monat = Mid(Wert, 3)
             Catch ex As Exception
-                tag = Mid(Wert, 4)
+                Monat = Mid(Wert, 4)
             End Try
-            Monat = Mid(Wert, 1, 2)
-            Wtag = Weekday(DateSerial(X, tag, Monat), vbSunday)
+            tag = Mid(Wert, 1, 2)
+            Wtag = Weekday(DateSerial(X, Monat, tag), vbSunday)
             ' The result is always a Thursday 1 to 7 days before the date, never the date itself.
             ' A Thursday (5) goes back 7 days and a Saturday (7) goes back 2.
             If Wtag < 6 Then
-                Datum = DateAdd(DateInterval.Day, (2 + Wtag) * -1, DateSerial(X, tag, Monat))
+                Datum = DateAdd(DateInterval.Day, (2 + Wtag) * -1, DateSerial(X, Monat, tag))
             Else
-                Datum = DateAdd(DateInterval.Day, (Wtag - 5) * -1, DateSerial(X, tag, Monat))
+                Datum = DateAdd(DateInterval.Day, (Wtag - 5) * -1, DateSerial(X, Monat, tag))
             End If
             Try
                 pro.BaseCalendars(Kalender).Exceptions.Add(MSProj.PjExceptionType.pjDaily, Datum, Datum, , Tagname)

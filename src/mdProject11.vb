@@ -142,23 +142,23 @@ Module mdProject11
             Try
                 ' If the text from the third character does not convert, it is read from the
                 ' fourth, which allows one separator character.
-                Tag = CInt(Mid(Wert, 3))
+                Monat = CInt(Mid(Wert, 3))
             Catch ex As Exception
-                Tag = CInt(Mid(Wert, 4))
+                Monat = CInt(Mid(Wert, 4))
             End Try
 
-            Monat = Mid(Wert, 1, 2)
+            Tag = Mid(Wert, 1, 2)
 
             ' DateSerial takes year, month, day, so the number after the first two characters is
             ' the month and the first two characters are the day.
-            WochenTag = Weekday(DateSerial(i, Tag, Monat), FirstDayOfWeek.Sunday)
+            WochenTag = Weekday(DateSerial(i, Monat, Tag), FirstDayOfWeek.Sunday)
 
             ' A Sunday goes back 6 days and any other day goes back to the Monday of its week,
             ' giving the Monday on or before the date. A Saturday goes back 5.
             If WochenTag < 2 Then
-                NewDay = DateAdd(DateInterval.Day, (5 + WochenTag) * -1, DateSerial(i, Tag, Monat))
+                NewDay = DateAdd(DateInterval.Day, (5 + WochenTag) * -1, DateSerial(i, Monat, Tag))
             Else
-                NewDay = DateAdd(DateInterval.Day, (WochenTag - 2) * -1, DateSerial(i, Tag, Monat))
+                NewDay = DateAdd(DateInterval.Day, (WochenTag - 2) * -1, DateSerial(i, Monat, Tag))
             End If
 
             Try
@@ -177,21 +177,21 @@ Module mdProject11
 
         For i = Von To Bis
             Try
-                Tag = CInt(Mid(Wert, 3))
+                Monat = CInt(Mid(Wert, 3))
             Catch ex As Exception
-                Tag = CInt(Mid(Wert, 4))
+                Monat = CInt(Mid(Wert, 4))
             End Try
 
-            Monat = Mid(Wert, 1, 2)
+            Tag = Mid(Wert, 1, 2)
 
-            WochenTag = Weekday(DateSerial(i, Tag, Monat), FirstDayOfWeek.Sunday)
+            WochenTag = Weekday(DateSerial(i, Monat, Tag), FirstDayOfWeek.Sunday)
 
             ' The result is always the Thursday strictly before the date. A Thursday yields the
             ' one a week earlier, and a Saturday goes back 2.
             If WochenTag < 6 Then
-                NewDay = DateAdd(DateInterval.Day, (2 + WochenTag) * -1, DateSerial(i, Tag, Monat))
+                NewDay = DateAdd(DateInterval.Day, (2 + WochenTag) * -1, DateSerial(i, Monat, Tag))
             Else
-                NewDay = DateAdd(DateInterval.Day, (WochenTag - 5) * -1, DateSerial(i, Tag, Monat))
+                NewDay = DateAdd(DateInterval.Day, (WochenTag - 5) * -1, DateSerial(i, Monat, Tag))
             End If
 
             Try
