@@ -53,7 +53,7 @@ Public Class frmFeiertage
         Dim rowEin As DataRow
         Dim strAlles As String
 
-        Dim colBreite As Integer = 25
+        Dim Zeile As Integer = 25
 
         'Inhalt einlesen
         strInhalt = My.Computer.FileSystem.ReadAllText(My.Application.Info.DirectoryPath & "\source\" & Datei & ".inop")
@@ -75,7 +75,7 @@ Public Class frmFeiertage
                 rowEin = .NewRow
 
                 'Entschlüsseln
-                strAlles = cd.TextDecode(colBreite, strZeichen)
+                strAlles = cd.TextDecode(Zeile, strZeichen)
                 ' Decoded layout: characters 1-5 hold the code, 13-112 the English name and
                 ' 114-213 the local name.
                 rowEin.Item(0) = Trim(Mid(strAlles, 1, 5))      'Code
@@ -85,7 +85,7 @@ Public Class frmFeiertage
                 ' The key passed to TextDecode starts at 25 and grows by one per record, so
                 ' records must be decoded in file order; dropping or reordering one record garbles
                 ' every record after it.
-                colBreite += 1
+                Zeile += 1
 
                 ' Demo mode stops after the record whose code starts with "de", so the "de" entry
                 ' selected in Load is read while later records are not.
@@ -118,7 +118,7 @@ Public Class frmFeiertage
         Dim rowEin As DataRow
         Dim strAlles As String
 
-        Dim colBreite As Integer = 25
+        Dim Zeile As Integer = 25
 
         'Inhalt einlesen
         dtTage = New DataTable
@@ -143,18 +143,18 @@ Public Class frmFeiertage
                 rowEin = .NewRow
 
                 'Entschlüsseln
-                strAlles = cd.TextDecode(colBreite, strZeichen)
+                strAlles = cd.TextDecode(Zeile, strZeichen)
                 ' Same record layout as the language file, but characters 1-9 hold the value
                 ' (Wert) and 11-12 the rule type (Art). Column 0 (Datum) is filled later by
                 ' DatumSetzen, and column 5 (Einfügen) stays DBNull unless DatumSetzen sets it.
-                rowEin.Item(4) = Trim(Mid(strAlles, 1, 9))       'Datum
+                rowEin.Item(4) = Trim(Mid(strAlles, 1, 9))       'Wert
                 rowEin.Item(1) = Trim(Mid(strAlles, 13, 100))    'Feiertag Englisch
                 rowEin.Item(2) = Trim(Mid(strAlles, 114, 100))   'Feiertag Und Dialekt
                 rowEin.Item(3) = Trim(Mid(strAlles, 11, 2))      'Art
 
                 .Rows.Add(rowEin)
 
-                colBreite += 1
+                Zeile += 1
             Loop
         End With
 
@@ -169,8 +169,6 @@ Public Class frmFeiertage
         Dim dtOst As DateTime
         Dim Monat As Integer
         Dim Tag As Integer
-        Dim i As Integer
-        Dim j As Integer
 
         ' Dates are computed for the start year only; the end year is used only when writing to
         ' the project.
@@ -230,23 +228,23 @@ Public Class frmFeiertage
 
                 Case 11 To 13
                     Try
-                        i = Mid(rowEin.Item(4).ToString, 3)
+                        Monat = Mid(rowEin.Item(4).ToString, 3)
                     Catch ex As Exception
-                        i = Mid(rowEin.Item(4).ToString, 4)
+                        Monat = Mid(rowEin.Item(4).ToString, 4)
                     End Try
-                    j = Mid(rowEin.Item(4).ToString, 1, 2)
-                    rowEin.Item(0) = DateSerial(Jahr, i, j)
+                    Tag = Mid(rowEin.Item(4).ToString, 1, 2)
+                    rowEin.Item(0) = DateSerial(Jahr, Monat, Tag)
 
                     rowEin.Item(5) = True
 
                 Case 14, 19
                     Try
-                        i = Mid(rowEin.Item(4).ToString, 3)
+                        Monat = Mid(rowEin.Item(4).ToString, 3)
                     Catch ex As Exception
-                        i = Mid(rowEin.Item(4).ToString, 4)
+                        Monat = Mid(rowEin.Item(4).ToString, 4)
                     End Try
-                    j = Mid(rowEin.Item(4).ToString, 1, 2)
-                    rowEin.Item(0) = DateSerial(Jahr, i, j)
+                    Tag = Mid(rowEin.Item(4).ToString, 1, 2)
+                    rowEin.Item(0) = DateSerial(Jahr, Monat, Tag)
                     rowEin.Item(5) = True
 
                 Case 17, 18        'Feiertag Donnerstag
