@@ -297,12 +297,12 @@ Module mdProject
         Dim Tagmax As Int16 = 10
         Dim Tag(Tagmax) As Date
 
-        Dim Zaehler, Verschieber As Int16
+        Dim Zaehler, Anzahl As Int16
         Dim Neues As Date
 
-        Verschieber = FeiertageLesen(Tag)
-        Array.Sort(Tag, 0, Verschieber)
-        For Zaehler = 1 To Verschieber - 1
+        Anzahl = FeiertageLesen(Tag)
+        Array.Sort(Tag, 0, Anzahl)
+        For Zaehler = 1 To Anzahl - 1
             ' Two entries exactly two days apart give a bridge day on the day between them.
             If DateDiff(DateInterval.Day, Tag(Zaehler - 1), Tag(Zaehler), vbSunday, FirstWeekOfYear.Jan1) = 2 Then
                 Neues = DateAdd(DateInterval.Day, -1, Tag(Zaehler))
@@ -315,7 +315,7 @@ Module mdProject
 
         If Art = 12 Then
 
-            For Zaehler = 0 To Verschieber - 1
+            For Zaehler = 0 To Anzahl - 1
                 ' For Art 12, a Tuesday entry adds the Monday before it. For Art 11, a Thursday
                 ' entry adds the Friday after it.
                 If Weekday(Tag(Zaehler), vbMonday) = 2 Then
@@ -328,7 +328,7 @@ Module mdProject
             Next Zaehler
         End If
         If Art = 11 Then
-            For Zaehler = 0 To Verschieber - 1
+            For Zaehler = 0 To Anzahl - 1
                 If Weekday(Tag(Zaehler), vbMonday) = 4 Then
                     Neues = DateAdd(DateInterval.Day, 1, Tag(Zaehler))
                     Try

@@ -309,8 +309,8 @@ Module mdProject11
 
 
     Sub Brückentag(ByVal Art As Short, ByVal Tagname As String, ByVal Kalender As String)
-        Dim Anzahl As Short = 10
-        Dim Feiertage(Anzahl) As Date
+        Dim Tagmax As Short = 10
+        Dim Feiertage(Tagmax) As Date
         Dim i As Short
         Dim TeilDatum As Date
 
