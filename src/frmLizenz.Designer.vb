@@ -28,11 +28,11 @@ Partial Class frmLizenz
         Me.txtLand = New System.Windows.Forms.TextBox
         Me.cboSprache = New System.Windows.Forms.ComboBox
         Me.txtLizenz = New System.Windows.Forms.TextBox
-        Me.Label1 = New System.Windows.Forms.Label
-        Me.Label2 = New System.Windows.Forms.Label
-        Me.Label3 = New System.Windows.Forms.Label
-        Me.Label4 = New System.Windows.Forms.Label
-        Me.Label5 = New System.Windows.Forms.Label
+        Me.lblFirma = New System.Windows.Forms.Label
+        Me.lblOrt = New System.Windows.Forms.Label
+        Me.lblLand = New System.Windows.Forms.Label
+        Me.lblLizenz = New System.Windows.Forms.Label
+        Me.lblSprache = New System.Windows.Forms.Label
         Me.SuspendLayout()
         '
         'cmdEnde
@@ -98,61 +98,61 @@ Partial Class frmLizenz
         Me.txtLizenz.Size = New System.Drawing.Size(121, 20)
         Me.txtLizenz.TabIndex = 7
         '
-        'Label1
+        'lblFirma
         '
-        Me.Label1.AutoSize = True
-        Me.Label1.Location = New System.Drawing.Point(13, 25)
-        Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(39, 13)
-        Me.Label1.TabIndex = 8
-        Me.Label1.Text = "Label1"
+        Me.lblFirma.AutoSize = True
+        Me.lblFirma.Location = New System.Drawing.Point(13, 25)
+        Me.lblFirma.Name = "lblFirma"
+        Me.lblFirma.Size = New System.Drawing.Size(39, 13)
+        Me.lblFirma.TabIndex = 8
+        Me.lblFirma.Text = "Label1"
         '
-        'Label2
+        'lblOrt
         '
-        Me.Label2.AutoSize = True
-        Me.Label2.Location = New System.Drawing.Point(12, 51)
-        Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(39, 13)
-        Me.Label2.TabIndex = 8
-        Me.Label2.Text = "Label1"
+        Me.lblOrt.AutoSize = True
+        Me.lblOrt.Location = New System.Drawing.Point(12, 51)
+        Me.lblOrt.Name = "lblOrt"
+        Me.lblOrt.Size = New System.Drawing.Size(39, 13)
+        Me.lblOrt.TabIndex = 8
+        Me.lblOrt.Text = "Label1"
         '
-        'Label3
+        'lblLand
         '
-        Me.Label3.AutoSize = True
-        Me.Label3.Location = New System.Drawing.Point(13, 77)
-        Me.Label3.Name = "Label3"
-        Me.Label3.Size = New System.Drawing.Size(39, 13)
-        Me.Label3.TabIndex = 8
-        Me.Label3.Text = "Label1"
+        Me.lblLand.AutoSize = True
+        Me.lblLand.Location = New System.Drawing.Point(13, 77)
+        Me.lblLand.Name = "lblLand"
+        Me.lblLand.Size = New System.Drawing.Size(39, 13)
+        Me.lblLand.TabIndex = 8
+        Me.lblLand.Text = "Label1"
         '
-        'Label4
+        'lblLizenz
         '
-        Me.Label4.AutoSize = True
-        Me.Label4.Location = New System.Drawing.Point(12, 146)
-        Me.Label4.Name = "Label4"
-        Me.Label4.Size = New System.Drawing.Size(39, 13)
-        Me.Label4.TabIndex = 8
-        Me.Label4.Text = "Label1"
+        Me.lblLizenz.AutoSize = True
+        Me.lblLizenz.Location = New System.Drawing.Point(12, 146)
+        Me.lblLizenz.Name = "lblLizenz"
+        Me.lblLizenz.Size = New System.Drawing.Size(39, 13)
+        Me.lblLizenz.TabIndex = 8
+        Me.lblLizenz.Text = "Label1"
         '
-        'Label5
+        'lblSprache
         '
-        Me.Label5.AutoSize = True
-        Me.Label5.Location = New System.Drawing.Point(12, 193)
-        Me.Label5.Name = "Label5"
-        Me.Label5.Size = New System.Drawing.Size(39, 13)
-        Me.Label5.TabIndex = 8
-        Me.Label5.Text = "Label1"
+        Me.lblSprache.AutoSize = True
+        Me.lblSprache.Location = New System.Drawing.Point(12, 193)
+        Me.lblSprache.Name = "lblSprache"
+        Me.lblSprache.Size = New System.Drawing.Size(39, 13)
+        Me.lblSprache.TabIndex = 8
+        Me.lblSprache.Text = "Label1"
         '
         'frmLizenz
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(396, 273)
-        Me.Controls.Add(Me.Label5)
-        Me.Controls.Add(Me.Label4)
-        Me.Controls.Add(Me.Label3)
-        Me.Controls.Add(Me.Label2)
-        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.lblSprache)
+        Me.Controls.Add(Me.lblLizenz)
+        Me.Controls.Add(Me.lblLand)
+        Me.Controls.Add(Me.lblOrt)
+        Me.Controls.Add(Me.lblFirma)
         Me.Controls.Add(Me.txtLizenz)
         Me.Controls.Add(Me.cboSprache)
         Me.Controls.Add(Me.txtLand)
@@ -176,9 +176,9 @@ Partial Class frmLizenz
     Friend WithEvents txtLand As System.Windows.Forms.TextBox
     Friend WithEvents cboSprache As System.Windows.Forms.ComboBox
     Friend WithEvents txtLizenz As System.Windows.Forms.TextBox
-    Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents Label3 As System.Windows.Forms.Label
-    Friend WithEvents Label4 As System.Windows.Forms.Label
-    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents lblFirma As System.Windows.Forms.Label
+    Friend WithEvents lblOrt As System.Windows.Forms.Label
+    Friend WithEvents lblLand As System.Windows.Forms.Label
+    Friend WithEvents lblLizenz As System.Windows.Forms.Label
+    Friend WithEvents lblSprache As System.Windows.Forms.Label
 End Class

@@ -51,11 +51,11 @@ Public Class frmLizenz
         Me.cmdEnde.Text = mdDatei.Sprache(3)
         Me.cmdLizenz.Text = mdDatei.Sprache(4)
         Me.cmdSpeichern.Text = mdDatei.Sprache(5)
-        Me.Label1.Text = mdDatei.Sprache(6)
-        Me.Label2.Text = mdDatei.Sprache(7)
-        Me.Label3.Text = mdDatei.Sprache(8)
-        Me.Label4.Text = mdDatei.Sprache(9)
-        Me.Label5.Text = mdDatei.Sprache(10)
+        Me.lblFirma.Text = mdDatei.Sprache(6)
+        Me.lblOrt.Text = mdDatei.Sprache(7)
+        Me.lblLand.Text = mdDatei.Sprache(8)
+        Me.lblLizenz.Text = mdDatei.Sprache(9)
+        Me.lblSprache.Text = mdDatei.Sprache(10)
     End Sub
 
     Private Sub cmdLizenz_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLizenz.Click
@@ -66,11 +66,11 @@ Public Class frmLizenz
     Private Sub Einstellung()
 
         If mdDatei.Demo = True Then
-            Me.Label4.Visible = True
+            Me.lblLizenz.Visible = True
             Me.txtLizenz.Visible = True
             Me.cmdLizenz.Visible = True
         Else
-            Me.Label4.Visible = False
+            Me.lblLizenz.Visible = False
             Me.txtLizenz.Visible = False
             Me.cmdLizenz.Visible = False
         End If
