@@ -473,7 +473,7 @@ Public Class frmFeiertage
 
             ' InStr returns 0 when no separator remains. Each entry must end with "|", so text
             ' after the last separator is dropped.
-            Do While InStr(Inhalt, "|") <> False
+            Do While InStr(Inhalt, "|") <> 0
                 dtKalEin = .NewRow
                 dtKalEin.Item(0) = Mid(Inhalt, 1, InStr(Inhalt, "|") - 1)
                 Inhalt = Mid(Inhalt, InStr(Inhalt, "|") + 1)
